@@ -5,7 +5,8 @@ Public Class Form2Tests
     Private Shared ReadOnly CapFile As String = Path.Combine(Application.StartupPath, "cap.jpg")
 
     Private Shared Function Cameras(ByVal ParamArray colours() As Color) As String
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "dralera-cameras")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Directory.CreateDirectory(folder)
         For i As Integer = 0 To colours.Length - 1
             Paint(Path.Combine(folder, "cam" & i & ".png"), colours(i))
