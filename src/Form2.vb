@@ -225,6 +225,10 @@ Public Class Form2
         Me.Show()
     End Sub
 
+    Private Sub StopAllarmeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopAllarmeToolStripMenuItem.Click
+        btnStop_LinkClicked(sender, Nothing)
+    End Sub
+
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         Try
             Timer1.Stop()

@@ -178,4 +178,53 @@ Public Class Form2Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub HidesToTheTrayAndOpensAgain()
+        Cameras(Color.Red)
+        Using form As Form2 = Open()
+            Assert.True(form.NotifyIcon1.Visible)
+            Raise(form.Panel5, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Assert.False(form.Visible)
+            form.ApriProgrammaToolStripMenuItem.PerformClick()
+            Assert.True(form.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TrayMenuOpensOnARightClickOnly()
+        Cameras(Color.Red)
+        Using form As Form2 = Open()
+            Raise(form.NotifyIcon1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Assert.False(form.ContextMenuStrip1.Visible)
+            Raise(form.NotifyIcon1, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+            Assert.True(form.ContextMenuStrip1.Visible)
+            form.ContextMenuStrip1.Hide()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TrayStopEndsTheBroadcast()
+        Cameras(Color.Red)
+        Using form As Form2 = Open()
+            Click(form.btnStart)
+            Broadcast(form)
+            AssertShows(Color.Red)
+            form.StopAllarmeToolStripMenuItem.PerformClick()
+            AssertStopped(form)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TrayExitEndsTheProgram()
+        Cameras(Color.Red)
+        Using form As Form2 = Open()
+            Click(form.btnStart)
+            Broadcast(form)
+            form.ExitToolStripMenuItem.PerformClick()
+            Assert.False(form.Timer1.Enabled)
+            Assert.False(form.NotifyIcon1.Visible)
+            Assert.DoesNotContain(form, Application.OpenForms.Cast(Of Form)())
+        End Using
+    End Sub
+
 End Class
