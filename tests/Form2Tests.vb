@@ -182,6 +182,7 @@ Public Class Form2Tests
     Public Sub HidesToTheTrayAndOpensAgain()
         Cameras(Color.Red)
         Using form As Form2 = Open()
+            form.Panel5.Refresh()
             Assert.True(form.NotifyIcon1.Visible)
             Raise(form.Panel5, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
             Assert.False(form.Visible)
