@@ -61,16 +61,12 @@ Public Class Form2Tests
         Pump(200)
     End Sub
 
-    Private Shared Function Frame() As Color
+    Private Shared Sub AssertShows(ByVal colour As Color)
         Using image As New Bitmap(New MemoryStream(File.ReadAllBytes(CapFile)))
             Assert.Equal(New Size(240, 180), image.Size)
-            Return image.GetPixel(120, 90)
+            Dim seen As Color = image.GetPixel(120, 90)
+            Assert.InRange(Math.Abs(CInt(seen.R) - colour.R) + Math.Abs(CInt(seen.G) - colour.G) + Math.Abs(CInt(seen.B) - colour.B), 0, 30)
         End Using
-    End Function
-
-    Private Shared Sub AssertShows(ByVal colour As Color)
-        Dim seen As Color = Frame()
-        Assert.InRange(Math.Abs(CInt(seen.R) - colour.R) + Math.Abs(CInt(seen.G) - colour.G) + Math.Abs(CInt(seen.B) - colour.B), 0, 30)
     End Sub
 
     Private Shared Sub AssertStopped(ByVal form As Form2)
