@@ -33,11 +33,15 @@ static int is_image(const struct dirent *entry)
     return 0;
 }
 
-/* Calls a method of a class in a loaded assembly; returns the exception it threw, or NULL. */
-static MonoObject *invoke(const char *assembly, const char *space, const char *name,
-                          const char *signature, void *self, void **args)
+/* A class of a loaded assembly named as its namespace (System.Drawing, System.Windows.Forms). */
+static MonoClass *class_of(const char *space, const char *name)
 {
-    MonoClass *klass = mono_class_from_name(mono_image_loaded(assembly), space, name);
+    return mono_class_from_name(mono_image_loaded(space), space, name);
+}
+
+/* Calls a method of the class; returns the exception it threw, or NULL. */
+static MonoObject *invoke(MonoClass *klass, const char *signature, void *self, void **args)
+{
     MonoMethodDesc *description = mono_method_desc_new(signature, 0);
     MonoMethod *method = mono_method_desc_search_in_class(description, klass);
     MonoObject *exception = NULL;
@@ -46,12 +50,17 @@ static MonoObject *invoke(const char *assembly, const char *space, const char *n
     return exception;
 }
 
-static void release(void)
+static void drop_frame(void)
 {
-    connected[0] = 0;
     if (frame)
         mono_gchandle_free(frame);
     frame = 0;
+}
+
+static void release(void)
+{
+    connected[0] = 0;
+    drop_frame();
 }
 
 int capGetDriverDescriptionA(short driver, char *name, int name_size, char *version, int version_size)
@@ -96,12 +105,12 @@ int SendMessageA(int window, int message, int wparam, void *lparam)
     case GRAB_FRAME_NOSTOP: {
         if (!connected[0])
             return 0;
-        MonoObject *bitmap = mono_object_new(domain, mono_class_from_name(mono_image_loaded("System.Drawing"), "System.Drawing", "Bitmap"));
+        MonoClass *bitmap_class = class_of("System.Drawing", "Bitmap");
+        MonoObject *bitmap = mono_object_new(domain, bitmap_class);
         void *args[] = { mono_string_new(domain, connected) };
-        if (invoke("System.Drawing", "System.Drawing", "Bitmap", ":.ctor(string)", bitmap, args))
+        if (invoke(bitmap_class, ":.ctor(string)", bitmap, args))
             return 0;
-        if (frame)
-            mono_gchandle_free(frame);
+        drop_frame();
         frame = mono_gchandle_new(bitmap, 0);
         return 1;
     }
@@ -109,7 +118,7 @@ int SendMessageA(int window, int message, int wparam, void *lparam)
         if (!frame)
             return 0;
         void *args[] = { mono_string_new(domain, "System.Drawing.Bitmap"), mono_gchandle_get_target(frame) };
-        return invoke("System.Windows.Forms", "System.Windows.Forms", "Clipboard", ":SetData(string,object)", NULL, args) == NULL;
+        return invoke(class_of("System.Windows.Forms", "Clipboard"), ":SetData(string,object)", NULL, args) == NULL;
     }
     default:  /* scale, preview rate and preview are accepted */
         return 1;
