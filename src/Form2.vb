@@ -165,6 +165,9 @@ Public Class Form2
                 Dim g As Graphics = Graphics.FromImage(scaledBitmap)
                 g.InterpolationMode = Drawing2D.InterpolationMode.Bicubic
                 g.DrawImage(abc1, 0, 0, 240, 180)
+                g.Dispose()
+                abc1.Dispose()
+                abc.Dispose()
 
                 ' Each tick overwrites the same cap.jpg in the startup folder, so the file holds
                 ' only the latest frame.
