@@ -150,24 +150,24 @@ Public Class Form2
             ' GetDataObject.
             SendMessage(Me.hHwnd, GRAB_FRAME_NOSTOP, 0, 0)
             SendMessage(Me.hHwnd, WM_CAP_EDIT_COPY, 0, 0)
-            Dim abc As Image
+            Dim frame As Image
             Dim data As IDataObject
 
             data = Clipboard.GetDataObject()
             If data.GetDataPresent(GetType(System.Drawing.Bitmap)) Then
 
-                abc = CType(data.GetData(GetType(System.Drawing.Bitmap)), Image)
-                Dim abc1 As Bitmap = New Bitmap(abc)
+                frame = CType(data.GetData(GetType(System.Drawing.Bitmap)), Image)
+                Dim frameCopy As Bitmap = New Bitmap(frame)
                 Dim scaledBitmap As Bitmap
                 ' The snapshot is always 240 by 180 at 24 bits per pixel, the same size as the
                 ' capture window, whatever size the driver copies.
                 scaledBitmap = New Bitmap(240, 180, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
                 Dim g As Graphics = Graphics.FromImage(scaledBitmap)
                 g.InterpolationMode = Drawing2D.InterpolationMode.Bicubic
-                g.DrawImage(abc1, 0, 0, 240, 180)
+                g.DrawImage(frameCopy, 0, 0, 240, 180)
                 g.Dispose()
-                abc1.Dispose()
-                abc.Dispose()
+                frameCopy.Dispose()
+                frame.Dispose()
 
                 ' Each tick overwrites the same cap.jpg in the startup folder, so the file holds
                 ' only the latest frame.
