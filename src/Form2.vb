@@ -17,10 +17,7 @@ Public Class Form2
     Private Const WM_CAP_SET_OVERLAY As Int32 = WM_CAP + 51
     Private Const WM_CAP_GRAB_FRAME As Long = WM_CAP + 60
 
-    ''' <summary>
-    ''' 1085 equals WM_CAP (&amp;H400, 1024) plus 61.
-    ''' </summary>
-    Const GRAB_FRAME_NOSTOP As Long = 1085L
+    Const GRAB_FRAME_NOSTOP As Long = WM_CAP + 61
     Private Const WM_CAP_SET_PREVIEW As Int32 = WM_CAP + 50
     Private Const WM_CAP_SET_PREVIEWRATE As Int32 = WM_CAP + 52
     Private Const WM_CAP_SET_SCALE As Int32 = WM_CAP + 53
