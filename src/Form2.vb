@@ -77,12 +77,6 @@ Public Class Form2
     End Sub
 
     Private Sub OpenPreviewWindow()
-        Dim lHeight As Integer
-        Dim lWidth As Integer
-
-        lHeight = picCapture.Height
-        lWidth = picCapture.Width
-
         ' The child window sits inside picCapture and matches its 240 by 180 design size.
         Me.hHwnd = capCreateCaptureWindowA(iDevice, WS_VISIBLE Or WS_CHILD, 0, 0, 240, 180, picCapture.Handle.ToInt32, 0)
 
